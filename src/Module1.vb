@@ -80,7 +80,7 @@ Module Module1
             If ReadCommandLine() Then
                 If ConnectionOn() Then
                     ws = New ServiceWLS.WLService()
-                    strUrl = "https://ws.example/WebLiveService/WLService.asmx"
+                    strUrl = My.Settings.IXRETRA_ServiceWLS_WLService
                     ConnectWLS(strUrl)
                 End If
             End If
@@ -322,7 +322,7 @@ Module Module1
                     If lTimeout = 0 Then lTimeout = 30000
                     System.Net.ServicePointManager.MaxServicePointIdleTime = lTimeout
                     ' strUrl is ByVal, so pointing it at the other service changes only this call.
-                    strUrl = "https://ws.example/WebCribisService/WebCribisService.asmx"
+                    strUrl = My.Settings.UrlWebCribisService
                     wsrs = CallWebService(strUrl & "?WSDL", "WebCribisServiceClass", "WebCribisServiceClass", "SOLNONEXRequestInviaEmail", params, strErrWS)
                     rs = MyCtypeResultKey(wsrs)
                 Case "ADDUTENANT"
@@ -342,7 +342,7 @@ Module Module1
                     params(11) = lCodRelease
                     If lTimeout = 0 Then lTimeout = 30000
                     System.Net.ServicePointManager.MaxServicePointIdleTime = lTimeout
-                    strUrl = "https://ws.example/WebCribisService/WebCribisService.asmx"
+                    strUrl = My.Settings.UrlWebCribisService
                     wsrs = CallWebService(strUrl & "?WSDL", "WebCribisServiceClass", "WebCribisServiceClass", "SOLNONEXRequestAddUserTenant", params, strErrWS)
                     rs = MyCtypeResultKey(wsrs)
                 Case "KEYDEMO"
@@ -365,7 +365,7 @@ Module Module1
                         params(13) = lCodRelease
                         If lTimeout = 0 Then lTimeout = 30000
                         System.Net.ServicePointManager.MaxServicePointIdleTime = lTimeout
-                        strUrl = "https://ws.example/WebCribisService/WebCribisService.asmx"
+                        strUrl = My.Settings.UrlWebCribisService
                         wsrs = CallWebService(strUrl & "?WSDL", "WebCribisServiceClass", "WebCribisServiceClass", "SOLNONEXRequestKeyDemo", params, strErrWS)
                         rs = MyCtypeResultKey(wsrs)
                     Catch ex As Exception
@@ -455,7 +455,7 @@ Module Module1
                         strMessage = strMessage & " WebException in Main(): " & webEx.Message & " status:" & webEx.Status
                         strMessageShow = "Impossibile connettersi a WLS : " & webEx.Status
                     Else
-                        ConnectWLS("https://ws.example/WebLiveService/WLService.asmx")
+                        ConnectWLS(My.Settings.IXRETRA_ServiceWLS_WLService)
                     End If
                 Else
                     lResultState = 21
@@ -788,7 +788,7 @@ Module Module1
     ''' value stays in lTimeout for the service calls made afterwards.
     ''' </summary>
     Function ConnectionOn() As Boolean
-        Dim url As New Uri("http://www.google.com/")
+        Dim url As New Uri(My.Settings.UrlConnectionOn)
         Dim response As Net.WebResponse = Nothing
         Dim checkConnection As Net.WebRequest = System.Net.WebRequest.Create(url)
         Try
