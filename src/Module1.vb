@@ -197,7 +197,7 @@ Module Module1
                         .ReferencedAssemblies.Add("System.dll")
                         .ReferencedAssemblies.Add("System.Data.dll")
                         .ReferencedAssemblies.Add("System.Web.Services.dll")
-                        .ReferencedAssemblies.Add("System.XML.dll")
+                        .ReferencedAssemblies.Add("System.Xml.dll")
                     End With
                     results = provider.CompileAssemblyFromDom(param, compileUnit)
                     provider.Dispose()
