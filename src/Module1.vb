@@ -76,8 +76,8 @@ Module Module1
             Dim ipProperties As IPGlobalProperties = IPGlobalProperties.GetIPGlobalProperties()
             Dim fqdn As String = ipProperties.DomainName
             lResultState = 0
-            If lTimeout > 0 Then lTimeout = lTimeout * 1000 'legg in secondi
             If ReadCommandLine() Then
+                If lTimeout > 0 Then lTimeout = lTimeout * 1000 'legg in secondi
                 If ConnectionOn() Then
                     ws = New ServiceWLS.WLService()
                     strUrl = My.Settings.IXRETRA_ServiceWLS_WLService
@@ -159,6 +159,7 @@ Module Module1
                 'DESCRIZIONE SERVIZIO
                 Dim description As ServiceDescription = _
                         ServiceDescription.Read(wsdlReader)
+                wsdlReader.Close()
                 Dim wsdlFound As Boolean = False
                 For Each svc As Service In description.Services
                     ' Equals is case-sensitive, so the service name must match the WSDL exactly.
@@ -273,7 +274,7 @@ Module Module1
             ' The value after /METHOD= keeps its original case, so it must arrive in upper case to
             ' match a case. An unknown or missing method matches nothing, rs stays Nothing and a
             ' blank result is written. ACTIVATE, KEYDEMO, USEKEY and LIVEUPDATE fall back to the
-            ' ws reference; SENDMAIL and ADDUTENANT have no fallback.
+            ' ws reference; SENDMAIL and ADDUTENANT have no fallback and report state 23.
             Select Case strMethod
                 Case "ACTIVATE"
                     Try
@@ -325,6 +326,7 @@ Module Module1
                     strUrl = My.Settings.UrlWebCribisService
                     wsrs = CallWebService(strUrl & "?WSDL", "WebCribisServiceClass", "WebCribisServiceClass", "SOLNONEXRequestInviaEmail", params, strErrWS)
                     rs = MyCtypeResultKey(wsrs)
+                    If rs Is Nothing Then Throw New Exception(Replace(strErrWS, ControlChars.NewLine, " "))
                 Case "ADDUTENANT"
                     Dim wsrs As Object
                     Dim params(11) As Object
@@ -345,6 +347,7 @@ Module Module1
                     strUrl = My.Settings.UrlWebCribisService
                     wsrs = CallWebService(strUrl & "?WSDL", "WebCribisServiceClass", "WebCribisServiceClass", "SOLNONEXRequestAddUserTenant", params, strErrWS)
                     rs = MyCtypeResultKey(wsrs)
+                    If rs Is Nothing Then Throw New Exception(Replace(strErrWS, ControlChars.NewLine, " "))
                 Case "KEYDEMO"
                     Try
                         Dim wsrs As Object
@@ -560,9 +563,8 @@ Module Module1
                                                                                 Else
                                                                                     sBlocco = "/TIMEOUT="
                                                                                     If arg.ToUpper.StartsWith(sBlocco) Then
-                                                                                        ' The value is used as milliseconds; the conversion
-                                                                                        ' in Main runs before parsing, while lTimeout is
-                                                                                        ' still 0.
+                                                                                        ' The value is in seconds; Main converts it to
+                                                                                        ' milliseconds after parsing.
                                                                                         lTimeout = CInt(arg.Remove(0, sBlocco.Length))
                                                                                     Else
                                                                                         sBlocco = "/IDRILASCIO="
@@ -784,16 +786,15 @@ Module Module1
     End Function
     ''' <summary>
     ''' This probes a public site, so that "no network" (state 25) can be told apart from a failure
-    ''' of the licence service (21, 26). It sets lTimeout to 10000 ms when it is still 0, and that
-    ''' value stays in lTimeout for the service calls made afterwards.
+    ''' of the licence service (21, 26). It waits 10000 ms when no /TIMEOUT is given, leaving
+    ''' lTimeout at 0 so that the service calls made afterwards apply their own defaults.
     ''' </summary>
     Function ConnectionOn() As Boolean
         Dim url As New Uri(My.Settings.UrlConnectionOn)
         Dim response As Net.WebResponse = Nothing
         Dim checkConnection As Net.WebRequest = System.Net.WebRequest.Create(url)
         Try
-            If lTimeout = 0 Then lTimeout = 10000
-            checkConnection.Timeout = lTimeout
+            checkConnection.Timeout = If(lTimeout = 0, 10000, lTimeout)
             response = checkConnection.GetResponse()
             response.Close()
             checkConnection = Nothing
@@ -805,6 +806,7 @@ Module Module1
             ' that detail is added to the technical message.
             If Not webEx.Response Is Nothing Then
                 strMessage = strMessage & " response: " & webEx.Response.ToString()
+                webEx.Response.Close()
             End If
             strMessageShow = "Impossibile connettersi alla rete : " & webEx.Status
             Return False

@@ -29,6 +29,13 @@ Public Class CommandTests
     End Sub
 
     <Fact>
+    Public Sub TimeoutIsGivenInSeconds()
+        Dim r = Runner.Run({"/METHOD=ACTIVATE", "/TIMEOUT=5"})
+        Assert.Equal("1", r("State"))
+        Assert.Equal("5000", r("CurrTimeout"))
+    End Sub
+
+    <Fact>
     Public Sub BusFieldsAreWrittenFromRelease2016()
         Dim r2016 = Runner.Run({"/METHOD=ACTIVATE", "/PROD=BUS", "/RELEASE=2016"})
         Assert.Equal("BUS", r2016("Prodotto"))
