@@ -72,16 +72,12 @@ Module Module1
     ''' </summary>
     Sub Main()
         Try
-            Dim strUrl As String = ""
-            Dim ipProperties As IPGlobalProperties = IPGlobalProperties.GetIPGlobalProperties()
-            Dim fqdn As String = ipProperties.DomainName
             lResultState = 0
             If ReadCommandLine() Then
                 If lTimeout > 0 Then lTimeout = lTimeout * 1000 'legg in secondi
                 If ConnectionOn() Then
                     ws = New ServiceWLS.WLService()
-                    strUrl = My.Settings.IXRETRA_ServiceWLS_WLService
-                    ConnectWLS(strUrl)
+                    ConnectWLS(My.Settings.IXRETRA_ServiceWLS_WLService)
                 End If
             End If
         Catch ex As Exception
