@@ -645,7 +645,7 @@ Module Module1
     Private Function ScriviFileReturn() As Boolean
         Dim dtLHU As New DataTable
         Dim dTime As Date
-        Dim sUrlFileHU As String = ""
+        Dim sMd5FileHU As String = ""
         Try
             If IO.File.Exists(strPathFile) Then
                 System.IO.File.Delete(strPathFile)
@@ -722,11 +722,11 @@ Module Module1
                         ' Only lu_md5 is checked for DBNull; when it is null, an empty value is
                         ' written.
                         If Not IsDBNull(dtLHU.Rows(i).Item("lu_md5")) Then
-                            sUrlFileHU = dtLHU.Rows(i).Item("lu_md5")
+                            sMd5FileHU = dtLHU.Rows(i).Item("lu_md5")
                         Else
-                            sUrlFileHU = ""
+                            sMd5FileHU = ""
                         End If
-                        WriteLineTextFile(wrFile, """LUMd5" & i + 1 & """ =""" & sUrlFileHU & """")
+                        WriteLineTextFile(wrFile, """LUMd5" & i + 1 & """ =""" & sMd5FileHU & """")
                         dTime = CDate(dtLHU.Rows(i).Item("lu_dataril"))
                         ' The date is written as yyyyMMdd, with month and day padded to two
                         ' digits; month 3 becomes "03". This output does not depend on the machine
@@ -766,16 +766,16 @@ Module Module1
             Dim retPsw As String
             Dim bArrayIn() As Byte
             Dim bArrayOut() As Byte
-            Dim oGen As System.Text.StringBuilder
+            Dim oHex As System.Text.StringBuilder
             bArrayIn = System.Text.Encoding.ASCII.GetBytes(sPsw)
-            Dim uniCode As System.Security.Cryptography.MD5
-            uniCode = New System.Security.Cryptography.MD5CryptoServiceProvider()
-            bArrayOut = uniCode.ComputeHash(bArrayIn)
-            oGen = New System.Text.StringBuilder(bArrayOut.Length)
+            Dim md5Hasher As System.Security.Cryptography.MD5
+            md5Hasher = New System.Security.Cryptography.MD5CryptoServiceProvider()
+            bArrayOut = md5Hasher.ComputeHash(bArrayIn)
+            oHex = New System.Text.StringBuilder(bArrayOut.Length)
             For i = 0 To bArrayOut.Length - 1
-                oGen.Append(bArrayOut(i).ToString("X2"))
+                oHex.Append(bArrayOut(i).ToString("X2"))
             Next
-            retPsw = oGen.ToString().ToLower()
+            retPsw = oHex.ToString().ToLower()
             Return retPsw
         Catch ex As Exception
         End Try
